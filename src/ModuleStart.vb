@@ -3,6 +3,12 @@ Imports system.reflection
 
 Module ModuleStart
 
+    'Programmstart: Hauptfenster erzeugen und anzeigen
+    Public Sub Main()
+        e2oForm = New FormMain
+        Application.Run(e2oForm)
+    End Sub
+
     'Wird immer als erstes gestartet (daher kein ini File möglich)
     Public Function load_applicationonce() As Boolean
         load_applicationonce = False
@@ -11,9 +17,12 @@ Module ModuleStart
         strAppPath = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
         If GetOSVersion() <> "WinCE" Then
             ' CodeBase is a URI, and GetDirectoryName turns it into "file:\C:\...", so the prefix
-            ' is cut to get a plain path; on WinCE it is left as is.
+            ' is cut to get a plain path.
             strAppPath = strAppPath.Replace("file:\", "")
         End If
+        ' On WinCE, and under Mono on Unix (also reported as "WinCE"), it is "file:/dir": the
+        ' "file:" is cut there too.
+        strAppPath = strAppPath.Replace("file:", "")
 
         strIniFile = strAppPath & "\" & "Excel2Outlook.ini"
         'Encoding
