@@ -92,12 +92,12 @@ Module ModuleStart
                     If Len(line) > 2 And InStr(line, "[") = 0 And InStr(line, "---") = 0 Then
                         Select Case section
                             Case "[Informationen]"
-                                ' A value containing "=" is split into more than two parts.
-                                AppParameter.setparams(line.Split("="c))
+                                ' Split at the first "=" only, so a value may contain "=".
+                                AppParameter.setparams(line.Split(New Char() {"="c}, 2))
                             Case "[Programmeinstellungen]"
-                                AppParameter.setparams(line.Split("="c))
+                                AppParameter.setparams(line.Split(New Char() {"="c}, 2))
                             Case "[Empfaenger]"
-                                AppParameter.setparams(line.Split("="c))
+                                AppParameter.setparams(line.Split(New Char() {"="c}, 2))
                         End Select
                     End If
                 Loop Until line Is Nothing
