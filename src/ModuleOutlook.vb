@@ -209,11 +209,11 @@ Module ModuleOutlook
                         '   --------------------------------------------------------------------------------------------
 
                         If ClassLicence.Check_Licence(AppParameter.strLicenceKey, AppParameter.strKundennummer) = False Then
-                            ' Unlicensed copies write the first three records only, whatever
-                            ' nDatensatzanzahl is.
-                            nAnzahl = 3
+                            ' Unlicensed copies write the first three records only. nDatensatzanzahl
+                            ' is one more than the rows read: slots past them may hold an earlier list.
+                            nAnzahl = Math.Min(3, nDatensatzanzahl - 1)
                         Else
-                            nAnzahl = nDatensatzanzahl
+                            nAnzahl = nDatensatzanzahl - 1
                         End If
 
                         ' The setting must start with "englis" for English subjects. Any other
@@ -444,9 +444,9 @@ Module ModuleOutlook
 
             If ClassLicence.Check_Licence(AppParameter.strLicenceKey, AppParameter.strKundennummer) = False Then
                 ' Unlicensed copies write the first three records only.
-                nAnzahl = 3
+                nAnzahl = Math.Min(3, nDatensatzanzahl - 1)
             Else
-                nAnzahl = nDatensatzanzahl
+                nAnzahl = nDatensatzanzahl - 1
             End If
 
             If AppParameter.strSprache.IndexOf("englis") = 0 Then
