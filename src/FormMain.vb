@@ -75,16 +75,12 @@ Public Class FormMain
         WriteReceiverTextbox()
     End Sub
 
-    Private Sub miLangD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miLangD.Click
-        AppParameter.strSprache = "deutsch"
-        load_res_files()
-        MenueLeisteBeschriften()
-        AlleLabelsBeschriftern()
-        HakenSetzen()
-    End Sub
-
-    Private Sub miLangE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miLangE.Click
-        AppParameter.strSprache = "englisch"
+    Private Sub miLang_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miLangD.Click, miLangE.Click
+        If sender Is miLangE Then
+            AppParameter.strSprache = "englisch"
+        Else
+            AppParameter.strSprache = "deutsch"
+        End If
         load_res_files()
         MenueLeisteBeschriften()
         AlleLabelsBeschriftern()

@@ -161,7 +161,8 @@ Public Class Items
             For Each strZeile As String In File.ReadAllLines(strDatei)
                 Dim aFelder() As String = strZeile.Split(vbTab(0))
                 If bKalender Then
-                    lEintraege.Add(New AppointmentItem(Me) With {
+                    lEintraege.Add(New AppointmentItem With {
+                        .oItems = Me,
                         .Subject = aFelder(0),
                         .Start = Date.ParseExact(aFelder(1), "yyyy-MM-dd HH:mm", CultureInfo.InvariantCulture),
                         .Duration = CInt(aFelder(2)),
@@ -169,7 +170,7 @@ Public Class Items
                         .ReminderSet = CBool(aFelder(4)),
                         .ReminderMinutesBeforeStart = CInt(aFelder(5))})
                 Else
-                    lEintraege.Add(New ContactItem(Me) With {.CompanyName = aFelder(0), .LastName = aFelder(1), .FirstName = aFelder(2)})
+                    lEintraege.Add(New ContactItem With {.oItems = Me, .CompanyName = aFelder(0), .LastName = aFelder(1), .FirstName = aFelder(2)})
                 End If
             Next
         End If
@@ -183,8 +184,8 @@ Public Class Items
 
     ' Ein neuer Eintrag; er zaehlt erst nach Save
     Public Function Add() As Object
-        If bKalender Then Return New AppointmentItem(Me)
-        Return New ContactItem(Me)
+        If bKalender Then Return New AppointmentItem With {.oItems = Me}
+        Return New ContactItem With {.oItems = Me}
     End Function
 
     ' Index ab 1
@@ -225,22 +226,23 @@ Public Class Items
     End Sub
 End Class
 
+' Termine und Kontakte gehoeren zu einem Items und werden mit ihm gespeichert
+Public MustInherit Class OutlookItem
+    Friend oItems As Items
+
+    Public Sub Save()
+        oItems.Speichern(Me)
+    End Sub
+End Class
+
 Public Class AppointmentItem
-    Private oItems As Items
+    Inherits OutlookItem
     Public Subject As String
     Public Start As Date
     Public Duration As Integer
     Public AllDayEvent As Boolean
     Public ReminderSet As Boolean
     Public ReminderMinutesBeforeStart As Integer
-
-    Friend Sub New(ByVal oIn As Items)
-        oItems = oIn
-    End Sub
-
-    Public Sub Save()
-        oItems.Speichern(Me)
-    End Sub
 
     Public Sub Delete()
         oItems.lEintraege.Remove(Me)
@@ -249,16 +251,8 @@ Public Class AppointmentItem
 End Class
 
 Public Class ContactItem
-    Private oItems As Items
+    Inherits OutlookItem
     Public CompanyName As String
     Public LastName As String
     Public FirstName As String
-
-    Friend Sub New(ByVal oIn As Items)
-        oItems = oIn
-    End Sub
-
-    Public Sub Save()
-        oItems.Speichern(Me)
-    End Sub
 End Class
