@@ -51,7 +51,8 @@ Module ModuleExcel
 
                     tlData.strFirma = ""
                     ' tlData is reused for every row; resetting here stops an empty cell from
-                    ' inheriting the previous row's text.
+                    ' inheriting the previous row's text or date.
+                    tlData.dDatum = Nothing
                     tlData.strNachname = ""
                     tlData.strVorname = ""
                     tlData.strDauer = ""
@@ -140,7 +141,11 @@ Module ModuleExcel
 
                     ModuleDeclare.nDatensatzanzahl += 1
                 End While
+                rs.Close()
+                con.Close()
             Else
+                ' No file, no rows: the list and the count start again from empty.
+                ModuleDeclare.nDatensatzanzahl = 1
                 MessageBox.Show(get_string("ERR_EXCEL_1") + " " + ModuleDeclare.AppParameter.strExcelpfad + " " + get_string("ERR_EXCEL_2"))
             End If
 

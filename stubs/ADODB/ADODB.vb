@@ -19,6 +19,11 @@ Public Class Connection
             End If
         Next
     End Sub
+
+    ' Die Datei ist schon nach Recordset.Open wieder zu; Close vergisst nur ihren Namen
+    Public Sub Close()
+        strDatei = Nothing
+    End Sub
 End Class
 
 Public Class Recordset
@@ -71,6 +76,10 @@ Public Class Recordset
 
     Public Sub MoveNext()
         nPosition += 1
+    End Sub
+
+    Public Sub Close()
+        lZeilen.Clear()
     End Sub
 
     ' Die Felder des aktuellen Datensatzes

@@ -94,8 +94,9 @@ Public Class Excel2OutlookTests
             "Beispiel GmbH - Datum 01.07.1990",
             "Geburtstag Schmidt, Anna - 12.12.1985 (wird gelöscht)",
             "Geburtstag Weber, Karl - 24.08.1960",
-            "Geburtstag Becker, Eva - 02.02.1975"}, e2oForm.lboxAdressen.Items.Cast(Of String).ToArray())
-        Assert.Equal("Info:" & vbLf & "Es wurden 5 Adressen eingelesen.", e2oForm.lblInfo.Text)
+            "Geburtstag Becker, Eva - 02.02.1975",
+            "Geburtstag Neu, Lea - 01.01.0001"}, e2oForm.lboxAdressen.Items.Cast(Of String).ToArray())
+        Assert.Equal("Info:" & vbLf & "Es wurden 6 Adressen eingelesen.", e2oForm.lblInfo.Text)
         Assert.True(e2oForm.miExportStart.Enabled)
         ' Die Vorlage hat nur Ueberschriften
         Einlesen(Path.Combine(strOrdner, "Excel2Outlook.xls"))
