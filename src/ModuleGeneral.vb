@@ -88,10 +88,9 @@ Module ModuleGeneral
         write_Ini = False
 
         Try
-            ' The backup name replaces every ".ini" in the path, and the match is case-sensitive.
-            ' For example, "C:\e2o\e2o.ini" becomes "C:\e2o\e2o.old", but a path ending in ".INI"
-            ' keeps its name, so both names are the same.
-            Dim strIniOld As String = strIniFile.Replace(".ini", ".old")
+            ' The backup name changes only the extension of the file name. For example,
+            ' "C:\e2o.ini\e2o.INI" becomes "C:\e2o.ini\e2o.old".
+            Dim strIniOld As String = Path.ChangeExtension(strIniFile, ".old")
             Dim fInfoIni As New FileInfo(strIniFile)
             Dim fInfoIniOld As New FileInfo(strIniOld)
 
@@ -147,7 +146,8 @@ Module ModuleGeneral
             write_RInitest.WriteLine("person_19 = " & AppParameter.strPerson19)
             write_RInitest.WriteLine("person_20 = " & AppParameter.strPerson20)
         Finally
-            write_RInitest.Close()
+            ' Nothing when the old file could not be moved away; that error goes to the caller.
+            If Not write_RInitest Is Nothing Then write_RInitest.Close()
         End Try
 
         ' This is reached only when nothing in the Try block threw. An exception reaches the
