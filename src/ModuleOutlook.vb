@@ -241,42 +241,43 @@ Module ModuleOutlook
                             If gbtlGeburtstage(nZaehler).strNachname = "" Then
                                 strText = gbtlGeburtstage(nZaehler).strFirma
                                 strBeschreibung = gbtlGeburtstage(nZaehler).strFirma
-                                ' The date is rebuilt as day.month.current year, for example
-                                ' 5.3.<this year> for a record dated 5 March of any year, and
-                                ' CDate reads it in the current culture. A 29 February record
-                                ' cannot be parsed in a non-leap year, and the exception ends the
-                                ' run through the outer Catch.
-                                oDate = CDate(gbtlGeburtstage(nZaehler).dDatum.Day.ToString & "." & gbtlGeburtstage(nZaehler).dDatum.Month.ToString & "." & System.DateTime.Now.Year.ToString)
+                                ' The date is moved to the current year, for example 5 March
+                                ' <this year> for a record dated 5 March of any year, whatever
+                                ' the culture. DateSerial makes 29 February 1 March in a non-leap
+                                ' year.
+                                oDate = DateSerial(System.DateTime.Now.Year, gbtlGeburtstage(nZaehler).dDatum.Month, gbtlGeburtstage(nZaehler).dDatum.Day)
                             Else
-                                oDate = CDate(gbtlGeburtstage(nZaehler).dDatum.Day.ToString & "." & gbtlGeburtstage(nZaehler).dDatum.Month.ToString & "." & System.DateTime.Now.Year.ToString)
+                                oDate = DateSerial(System.DateTime.Now.Year, gbtlGeburtstage(nZaehler).dDatum.Month, gbtlGeburtstage(nZaehler).dDatum.Day)
                                 strText = strTempText & gbtlGeburtstage(nZaehler).strNachname & ", " & gbtlGeburtstage(nZaehler).strVorname
                                 strBeschreibung = strTempText & gbtlGeburtstage(nZaehler).strNachname & ", " & gbtlGeburtstage(nZaehler).strVorname
                             End If
                             ' Before each record the whole calendar is scanned and every
-                            ' appointment whose subject contains strText is deleted. Running again
-                            ' therefore replaces the entries instead of duplicating them.
+                            ' appointment whose subject is strText, or strText followed by " (" as
+                            ' written below, is deleted. Running again therefore replaces the
+                            ' entries instead of duplicating them.
                             nFolderCount = oFolder.Items.Count()
                             liEntries = oFolder.Items
-                            oAppointmentItem = liEntries.GetFirst
+                            oAppointmentItem = liEntries.GetLast
 
-                            ' The count is taken once before the scan. Each pass advances by
+                            ' The count is taken once before the scan. Each pass moves back by
                             ' exactly one item, including when an item fails, so the loop always
-                            ' ends.
+                            ' ends; going backwards, a deletion doesn't shift the items still to
+                            ' come.
                             While nZaehler2 < nFolderCount
                                 Try
-                                    ' An empty search text is skipped because IndexOf("") returns
-                                    ' 0 and would match, and so delete, every subject.
+                                    ' An empty search text is skipped: no record writes an empty
+                                    ' subject.
                                     If strText <> "" Then
                                         If oAppointmentItem.Subject.ToString <> "" Then
-                                            If oAppointmentItem.Subject.IndexOf(strText) > -1 Then
+                                            If oAppointmentItem.Subject = strText Or oAppointmentItem.Subject.StartsWith(strText & " (") Then
                                                 oAppointmentItem.Delete()
                                             End If
                                         End If
                                     End If
-                                    oAppointmentItem = liEntries.GetNext
+                                    oAppointmentItem = liEntries.GetPrevious
                                     nZaehler2 = nZaehler2 + 1
                                 Catch ex As Exception
-                                    oAppointmentItem = liEntries.GetNext
+                                    oAppointmentItem = liEntries.GetPrevious
                                     nZaehler2 = nZaehler2 + 1
                                 End Try
 
@@ -287,13 +288,13 @@ Module ModuleOutlook
                             If (gbtlGeburtstage(nZaehler).strNachname = "" And gbtlGeburtstage(nZaehler).strFirma = "") Or gbtlGeburtstage(nZaehler).bDelete = True Then
                             Else
                                 If gbtlGeburtstage(nZaehler).strNachname = "" Then
-                                    oDate = CDate(gbtlGeburtstage(nZaehler).dDatum.Day.ToString & "." & gbtlGeburtstage(nZaehler).dDatum.Month.ToString & "." & System.DateTime.Now.Year.ToString)
+                                    oDate = DateSerial(System.DateTime.Now.Year, gbtlGeburtstage(nZaehler).dDatum.Month, gbtlGeburtstage(nZaehler).dDatum.Day)
                                     strBeschreibung = gbtlGeburtstage(nZaehler).strFirma
                                 Else
-                                    oDate = CDate(gbtlGeburtstage(nZaehler).dDatum.Day.ToString & "." & gbtlGeburtstage(nZaehler).dDatum.Month.ToString & "." & System.DateTime.Now.Year.ToString)
+                                    oDate = DateSerial(System.DateTime.Now.Year, gbtlGeburtstage(nZaehler).dDatum.Month, gbtlGeburtstage(nZaehler).dDatum.Day)
                                     ' The stored subject adds company and original date, for
                                     ' example "Birthday Last, First (Company, 05.03.1970)" in the
-                                    ' culture's short date format. It still contains strText, so
+                                    ' culture's short date format. It begins with strText and " (", so
                                     ' the next run finds it.
                                     strBeschreibung = strTempText & gbtlGeburtstage(nZaehler).strNachname & ", " & gbtlGeburtstage(nZaehler).strVorname & " (" & gbtlGeburtstage(nZaehler).strFirma & ", " & gbtlGeburtstage(nZaehler).dDatum.ToShortDateString & ")"
                                 End If
@@ -301,7 +302,7 @@ Module ModuleOutlook
                                 ' ------------------------------------------------------------------------------------
                                 ' Start
                                 If gbtlGeburtstage(nZaehler).strStartzeit = "" Then
-                                    ' oDate comes from a date-only string, so its hour is 0 and
+                                    ' oDate comes from DateSerial, so its hour is 0 and
                                     ' nDiff equals the configured hour. "8" gives 08:00, and a
                                     ' value of 24 or more moves the entry to the next day.
                                     If oDate.Hour <> AppParameter.strWeckzeit Then
@@ -467,39 +468,39 @@ Module ModuleOutlook
                 If gbtlGeburtstage(nZaehler).strNachname = "" Then
                     strFilter = "[Subject]=" & gbtlGeburtstage(nZaehler).strFirma
                     strBeschreibung = gbtlGeburtstage(nZaehler).strFirma
-                    ' Day.month.current year read by CDate in the current culture. A 29 February
-                    ' record cannot be parsed in a non-leap year.
-                    oDate = CDate(gbtlGeburtstage(nZaehler).dDatum.Day.ToString & "." & gbtlGeburtstage(nZaehler).dDatum.Month.ToString & "." & System.DateTime.Now.Year.ToString)
+                    ' Day and month in the current year; 29 February becomes 1 March in a non-leap
+                    ' year.
+                    oDate = DateSerial(System.DateTime.Now.Year, gbtlGeburtstage(nZaehler).dDatum.Month, gbtlGeburtstage(nZaehler).dDatum.Day)
                 Else
-                    oDate = CDate(gbtlGeburtstage(nZaehler).dDatum.Day.ToString & "." & gbtlGeburtstage(nZaehler).dDatum.Month.ToString & "." & System.DateTime.Now.Year.ToString)
+                    oDate = DateSerial(System.DateTime.Now.Year, gbtlGeburtstage(nZaehler).dDatum.Month, gbtlGeburtstage(nZaehler).dDatum.Day)
                     strFilter = "[Subject]=" & strTempText & gbtlGeburtstage(nZaehler).strNachname
                     strBeschreibung = strTempText & gbtlGeburtstage(nZaehler).strNachname & ", " & gbtlGeburtstage(nZaehler).strVorname
                 End If
-                ' Every appointment whose subject contains strBeschreibung, for example "Birthday
-                ' Last, First", is deleted before the record is written again.
+                ' Every appointment whose subject is strBeschreibung, for example "Birthday
+                ' Last, First", or begins with it and " (", is deleted before the record is
+                ' written again. The scan runs backwards, one item a pass, also when one fails.
                 nFolderCount = oFolder.Items.Count()
                 Dim liEntries As Outlook.Items
 
                 liEntries = oFolder.Items
-                oAppointmentItem = liEntries.GetFirst
+                oAppointmentItem = liEntries.GetLast
 
                 While nZaehler2 < nFolderCount
                     Try
                         If oAppointmentItem.Subject.ToString <> "" Then
-                            ' An empty search text would match every subject through IndexOf, so
-                            ' it is skipped.
+                            ' An empty search text is skipped: no record writes an empty subject.
                             If strBeschreibung <> "" Then
-                                If oAppointmentItem.Subject.IndexOf(strBeschreibung) > -1 Then
+                                If oAppointmentItem.Subject = strBeschreibung Or oAppointmentItem.Subject.StartsWith(strBeschreibung & " (") Then
                                     oAppointmentItem.Delete()
                                 End If
                             End If
                         End If
+                        oAppointmentItem = liEntries.GetPrevious
+                        nZaehler2 = nZaehler2 + 1
                     Catch ex As Exception
-                        oAppointmentItem = liEntries.GetNext
+                        oAppointmentItem = liEntries.GetPrevious
                         nZaehler2 = nZaehler2 + 1
                     End Try
-                    oAppointmentItem = liEntries.GetNext
-                    nZaehler2 = nZaehler2 + 1
 
                 End While
 
@@ -508,18 +509,18 @@ Module ModuleOutlook
                 If (gbtlGeburtstage(nZaehler).strNachname = "" And gbtlGeburtstage(nZaehler).strFirma = "") Or gbtlGeburtstage(nZaehler).bDelete = True Then
                 Else
                     If gbtlGeburtstage(nZaehler).strNachname = "" Then
-                        oDate = CDate(gbtlGeburtstage(nZaehler).dDatum.Day.ToString & "." & gbtlGeburtstage(nZaehler).dDatum.Month.ToString & "." & System.DateTime.Now.Year.ToString)
+                        oDate = DateSerial(System.DateTime.Now.Year, gbtlGeburtstage(nZaehler).dDatum.Month, gbtlGeburtstage(nZaehler).dDatum.Day)
                         strBeschreibung = gbtlGeburtstage(nZaehler).strFirma
                     Else
-                        oDate = CDate(gbtlGeburtstage(nZaehler).dDatum.Day.ToString & "." & gbtlGeburtstage(nZaehler).dDatum.Month.ToString & "." & System.DateTime.Now.Year.ToString)
+                        oDate = DateSerial(System.DateTime.Now.Year, gbtlGeburtstage(nZaehler).dDatum.Month, gbtlGeburtstage(nZaehler).dDatum.Day)
                         strBeschreibung = strTempText & gbtlGeburtstage(nZaehler).strNachname & ", " & gbtlGeburtstage(nZaehler).strVorname & " (" & gbtlGeburtstage(nZaehler).strFirma & ", " & gbtlGeburtstage(nZaehler).dDatum.ToShortDateString & ")"
                     End If
 
                     ' ------------------------------------------------------------------------------------
                     ' Start
                     If gbtlGeburtstage(nZaehler).strStartzeit = "" Then
-                        ' The hour from CDate is 0, so the configured hour is added directly. For
-                        ' example, "7" gives 07:00.
+                        ' The hour from DateSerial is 0, so the configured hour is added directly.
+                        ' For example, "7" gives 07:00.
                         If oDate.Hour <> AppParameter.strWeckzeit Then
                             nDiff = (CInt(AppParameter.strWeckzeit) - oDate.Hour)
                             oDate = oDate.AddHours(nDiff)

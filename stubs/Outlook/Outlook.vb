@@ -150,8 +150,7 @@ Public Class Items
     Private strDatei As String
     Private bKalender As Boolean
     Friend lEintraege As New List(Of Object)
-    ' GetFirst/GetNext laufen ueber die Eintraege, wie sie bei GetFirst waren
-    Private aDurchlauf() As Object
+    ' GetLast/GetPrevious laufen rueckwaerts ueber die Eintraege, wie sie gerade sind
     Private nPosition As Integer
 
     Friend Sub New(ByVal strDateiname As String, ByVal bIstKalender As Boolean)
@@ -194,19 +193,18 @@ Public Class Items
         Speichern()
     End Sub
 
-    Public Function GetFirst() As Object
-        aDurchlauf = lEintraege.ToArray()
-        nPosition = 0
+    Public Function GetLast() As Object
+        nPosition = lEintraege.Count - 1
         Return Aktueller()
     End Function
 
-    Public Function GetNext() As Object
-        nPosition += 1
+    Public Function GetPrevious() As Object
+        nPosition -= 1
         Return Aktueller()
     End Function
 
     Private Function Aktueller() As Object
-        If aDurchlauf IsNot Nothing AndAlso nPosition < aDurchlauf.Length Then Return aDurchlauf(nPosition)
+        If nPosition >= 0 And nPosition < lEintraege.Count Then Return lEintraege(nPosition)
         Return Nothing
     End Function
 

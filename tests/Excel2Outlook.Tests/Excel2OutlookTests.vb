@@ -154,19 +154,33 @@ Public Class Excel2OutlookTests
     End Sub
 
     ' Startstunde aus Weckzeit oder Startzeit; Dauer leer, 0 oder 1440 gibt 15; Erinnerung leer gibt 30;
-    ' eine Firmenzeile traegt nur den Firmennamen, eine Namenszeile Name, Firma und Datum
+    ' eine Firmenzeile traegt nur den Firmennamen, eine Namenszeile Name, Firma und Datum; die
+    ' Firmenzeile loescht nicht den Termin einer Person dieser Firma; Tag und Monat gelten in jeder
+    ' Kultur, der 29. Februar wird ausserhalb eines Schaltjahrs der 1. Maerz
     <Fact>
     Public Sub Termine_Startstunde_Dauer_Erinnerung_Firma_und_Name()
         Starten("[Programmeinstellungen]" & vbLf & "weckzeit = 6" & vbLf)
-        gbtlGeburtstage(0) = New gbtlAppointmentListe With {.strFirma = "ACME", .dDatum = #3/5/1970#, .strStartzeit = "", .strDauer = "", .strErinnerung = ""}
-        gbtlGeburtstage(1) = New gbtlAppointmentListe With {.strNachname = "Roth", .strVorname = "Ina", .strFirma = "ACME", .dDatum = #3/6/1970#, .strStartzeit = "14", .strDauer = "0", .strErinnerung = "5"}
+        gbtlGeburtstage(0) = New gbtlAppointmentListe With {.strNachname = "Roth", .strVorname = "Ina", .strFirma = "ACME", .dDatum = #3/6/1970#, .strStartzeit = "14", .strDauer = "0", .strErinnerung = "5"}
+        gbtlGeburtstage(1) = New gbtlAppointmentListe With {.strFirma = "ACME", .dDatum = #3/5/1970#, .strStartzeit = "", .strDauer = "", .strErinnerung = ""}
         gbtlGeburtstage(2) = New gbtlAppointmentListe With {.strNachname = "Lang", .strVorname = "Tom", .strFirma = "", .dDatum = #3/7/1970#, .strStartzeit = "", .strDauer = "1440", .strErinnerung = ""}
         nDatensatzanzahl = 4
         WriteBirthdaysLocal()
         Assert.Equal(New String() {
-            "ACME" & vbTab & strJahr & "-03-05 06:00" & vbTab & "15" & vbTab & "False" & vbTab & "True" & vbTab & "30",
             "Geburtstag Roth, Ina (ACME, 06.03.1970)" & vbTab & strJahr & "-03-06 14:00" & vbTab & "15" & vbTab & "False" & vbTab & "True" & vbTab & "5",
+            "ACME" & vbTab & strJahr & "-03-05 06:00" & vbTab & "15" & vbTab & "False" & vbTab & "True" & vbTab & "30",
             "Geburtstag Lang, Tom (, 07.03.1970)" & vbTab & strJahr & "-03-07 06:00" & vbTab & "15" & vbTab & "False" & vbTab & "True" & vbTab & "30"}, Ablage("Calendar.txt"))
+        Dim oKultur As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            gbtlGeburtstage(0) = New gbtlAppointmentListe With {.strFirma = "Muster AG", .dDatum = #3/13/1970#}
+            gbtlGeburtstage(1) = New gbtlAppointmentListe With {.strFirma = "Schalt AG", .dDatum = #2/29/1980#}
+            nDatensatzanzahl = 3
+            WriteBirthdaysLocal()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oKultur
+        End Try
+        Assert.Contains("Muster AG" & vbTab & strJahr & "-03-13 06:00" & vbTab & "15" & vbTab & "False" & vbTab & "True" & vbTab & "30", Ablage("Calendar.txt"))
+        Assert.Contains("Schalt AG" & vbTab & strJahr & If(Date.IsLeapYear(Now.Year), "-02-29", "-03-01") & " 06:00" & vbTab & "15" & vbTab & "False" & vbTab & "True" & vbTab & "30", Ablage("Calendar.txt"))
     End Sub
 
     ' Eine kuerzere Liste nach einer laengeren: nur ihre eigenen Zeilen werden geschrieben
