@@ -46,7 +46,7 @@ Module ModuleDeclare
             strMailclient = "outlook"
             strWeckzeit = "10"
             ' Holds the same default as strWeckzeit, as an integer.
-            nWeckzeit = CInt("10")
+            nWeckzeit = 10
             strZugriff = "Exchange"
             strPerson01 = ""
             strPerson02 = ""

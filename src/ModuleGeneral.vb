@@ -62,13 +62,13 @@ Module ModuleGeneral
                 Case PlatformID.Win32Windows
                     ' Major = 4, Minor = 0    - Windows 95
                     ' Major = 4, Minor = 10   - Windows 98
-                    ' Major = 4, Minor = "90" - Windows Me
+                    ' Major = 4, Minor = 90   - Windows Me
                     Select Case .Minor
                         Case 0  ' 95
                             GetOSVersion = "Win95"
                         Case 10 ' 98
                             GetOSVersion = "Win98"
-                        Case "90" ' Me
+                        Case 90 ' Me
                             GetOSVersion = "WinME"
                     End Select
                 ' Every platform other than Win32NT and Win32Windows is reported as "WinCE", not

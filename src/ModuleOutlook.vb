@@ -54,7 +54,7 @@ Module ModuleOutlook
 
             nAnzahl = oFolder.Items.Count()
 
-            If CInt(nAnzahl) > 0 Then
+            If nAnzahl > 0 Then
                 ' Items is indexed from 1. Removing from the last index downwards keeps the lower
                 ' indices pointing at items not yet removed.
                 Do Until nAnzahl = 0
@@ -427,7 +427,7 @@ Module ModuleOutlook
         Dim strBeschreibung As String
 
         ' -------------------------------------------------------------------------------------------
-        oNamespace = CType(OutlookApp.GetNamespace("MAPI"), Outlook.NameSpace)
+        oNamespace = OutlookApp.GetNamespace("MAPI")
         oMail = CType(OutlookApp.CreateItem(Outlook.OlItemType.olMailItem), Outlook.MailItem)
 
         '   --------------------------------------------------------------------------------------------
