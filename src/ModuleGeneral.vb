@@ -84,7 +84,7 @@ Module ModuleGeneral
     '   22-08-2006
     '***********************************************************************************************
     Public Function write_Ini() As Boolean
-        Dim write_RInitest As StreamWriter
+        Dim swIni As StreamWriter
         write_Ini = False
 
         Try
@@ -108,46 +108,46 @@ Module ModuleGeneral
             ' Append mode is passed, but the old file has just been moved away, so the writer
             ' starts a new file. The previous settings stay in the .old file if writing stops
             ' partway.
-            write_RInitest = New StreamWriter(strIniFile, True)
+            swIni = New StreamWriter(strIniFile, True)
 
             ' Each entry is written as "key = value" with the value as it is. A value containing a
             ' line break would split into a second line and break the entry.
-            write_RInitest.WriteLine("[Informationen]")
-            write_RInitest.WriteLine("version = " & AppParameter.strVersion)
-            write_RInitest.WriteLine("sprache = " & AppParameter.strSprache)
-            write_RInitest.WriteLine("kundennummer = " & AppParameter.strKundennummer)
-            write_RInitest.WriteLine("licencekey = " & AppParameter.strLicenceKey)
-            write_RInitest.WriteLine("")
-            write_RInitest.WriteLine("[Programmeinstellungen]")
-            write_RInitest.WriteLine("excelpfad = " & AppParameter.strExcelpfad)
-            write_RInitest.WriteLine("mailclient = " & AppParameter.strMailclient)
-            write_RInitest.WriteLine("weckzeit = " & AppParameter.strWeckzeit)
-            write_RInitest.WriteLine("zugriff = " & AppParameter.strZugriff)
-            write_RInitest.WriteLine("")
-            write_RInitest.WriteLine("[Empfaenger]")
-            write_RInitest.WriteLine("person_01 = " & AppParameter.strPerson01)
-            write_RInitest.WriteLine("person_02 = " & AppParameter.strPerson02)
-            write_RInitest.WriteLine("person_03 = " & AppParameter.strPerson03)
-            write_RInitest.WriteLine("person_04 = " & AppParameter.strPerson04)
-            write_RInitest.WriteLine("person_05 = " & AppParameter.strPerson05)
-            write_RInitest.WriteLine("person_06 = " & AppParameter.strPerson06)
-            write_RInitest.WriteLine("person_07 = " & AppParameter.strPerson07)
-            write_RInitest.WriteLine("person_08 = " & AppParameter.strPerson08)
-            write_RInitest.WriteLine("person_09 = " & AppParameter.strPerson09)
-            write_RInitest.WriteLine("person_10 = " & AppParameter.strPerson10)
-            write_RInitest.WriteLine("person_11 = " & AppParameter.strPerson11)
-            write_RInitest.WriteLine("person_12 = " & AppParameter.strPerson12)
-            write_RInitest.WriteLine("person_13 = " & AppParameter.strPerson13)
-            write_RInitest.WriteLine("person_14 = " & AppParameter.strPerson14)
-            write_RInitest.WriteLine("person_15 = " & AppParameter.strPerson15)
-            write_RInitest.WriteLine("person_16 = " & AppParameter.strPerson16)
-            write_RInitest.WriteLine("person_17 = " & AppParameter.strPerson17)
-            write_RInitest.WriteLine("person_18 = " & AppParameter.strPerson18)
-            write_RInitest.WriteLine("person_19 = " & AppParameter.strPerson19)
-            write_RInitest.WriteLine("person_20 = " & AppParameter.strPerson20)
+            swIni.WriteLine("[Informationen]")
+            swIni.WriteLine("version = " & AppParameter.strVersion)
+            swIni.WriteLine("sprache = " & AppParameter.strSprache)
+            swIni.WriteLine("kundennummer = " & AppParameter.strKundennummer)
+            swIni.WriteLine("licencekey = " & AppParameter.strLicenceKey)
+            swIni.WriteLine("")
+            swIni.WriteLine("[Programmeinstellungen]")
+            swIni.WriteLine("excelpfad = " & AppParameter.strExcelpfad)
+            swIni.WriteLine("mailclient = " & AppParameter.strMailclient)
+            swIni.WriteLine("weckzeit = " & AppParameter.strWeckzeit)
+            swIni.WriteLine("zugriff = " & AppParameter.strZugriff)
+            swIni.WriteLine("")
+            swIni.WriteLine("[Empfaenger]")
+            swIni.WriteLine("person_01 = " & AppParameter.strPerson01)
+            swIni.WriteLine("person_02 = " & AppParameter.strPerson02)
+            swIni.WriteLine("person_03 = " & AppParameter.strPerson03)
+            swIni.WriteLine("person_04 = " & AppParameter.strPerson04)
+            swIni.WriteLine("person_05 = " & AppParameter.strPerson05)
+            swIni.WriteLine("person_06 = " & AppParameter.strPerson06)
+            swIni.WriteLine("person_07 = " & AppParameter.strPerson07)
+            swIni.WriteLine("person_08 = " & AppParameter.strPerson08)
+            swIni.WriteLine("person_09 = " & AppParameter.strPerson09)
+            swIni.WriteLine("person_10 = " & AppParameter.strPerson10)
+            swIni.WriteLine("person_11 = " & AppParameter.strPerson11)
+            swIni.WriteLine("person_12 = " & AppParameter.strPerson12)
+            swIni.WriteLine("person_13 = " & AppParameter.strPerson13)
+            swIni.WriteLine("person_14 = " & AppParameter.strPerson14)
+            swIni.WriteLine("person_15 = " & AppParameter.strPerson15)
+            swIni.WriteLine("person_16 = " & AppParameter.strPerson16)
+            swIni.WriteLine("person_17 = " & AppParameter.strPerson17)
+            swIni.WriteLine("person_18 = " & AppParameter.strPerson18)
+            swIni.WriteLine("person_19 = " & AppParameter.strPerson19)
+            swIni.WriteLine("person_20 = " & AppParameter.strPerson20)
         Finally
             ' Nothing when the old file could not be moved away; that error goes to the caller.
-            If Not write_RInitest Is Nothing Then write_RInitest.Close()
+            If Not swIni Is Nothing Then swIni.Close()
         End Try
 
         ' This is reached only when nothing in the Try block threw. An exception reaches the

@@ -142,12 +142,12 @@ Module ModuleOutlook
 
         oFolder = oApp.GetNamespace("MAPI").Folders.GetFirst
         oFolder.folders.GetFirst()
-        Dim otest As Outlook.MAPIFolder = oFolder.folders.GetLast()
+        Dim oSubFolder As Outlook.MAPIFolder = oFolder.folders.GetLast()
         nFolderCount = oFolder.folders.Count
         Do While nCounter < nFolderCount
-            MessageBox.Show(otest.Name)
+            MessageBox.Show(oSubFolder.Name)
 
-            otest = oFolder.folders.GetPrevious
+            oSubFolder = oFolder.folders.GetPrevious
             nCounter = nCounter + 1
         Loop
 
